@@ -1,0 +1,15 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="FendaNor.WebForm4" %>
+<html>
+<head><title>ข่าวเศรษฐกิจ</title><meta http-equiv="Content-Type" content="text/html; charset=utf-8" /></head>
+<body>
+<form id="Form1" method="post" runat="server">
+<table width="1000" border="0" cellspacing="0" cellpadding="0">
+<tr><td colspan="2"><asp:HyperLink id="HyperLink1" runat="server" NavigateUrl="index.aspx" Text="หน้าแรก" /></td></tr>
+<tr>
+<td valign="top"><asp:Label id="Label1" runat="server" /><asp:Label id="Label2" runat="server" /><asp:Label id="Label4" runat="server" /></td>
+<td valign="top"><asp:Label id="Label3" runat="server" /><asp:Label id="Label7" runat="server" /></td>
+</tr>
+</table>
+</form>
+</body>
+</html>
