@@ -172,6 +172,20 @@ Public Class PageTests
     End Sub
 
     <Fact>
+    Public Sub ReportEditButtonEditsTheApplication()
+        SeedMembers()
+        Dim Report As New Browser
+        Report.Open("Thai_GarviVel/TVB_Application_Report.aspx?ID=C001")
+        Report.Click("Button2")
+        Assert.Equal("/Thai_GarviVel/TVB_Application.aspx?EDIT=2&ID=C001", Report.Location.PathAndQuery)
+        Assert.Contains("value=""Sample Co""", Report.Page)
+        Assert.Contains("value=""021234567""", Report.Page)
+        Report.Click("Button1", "TextBox2", "Sample Trading Co", "TextBox9", "029999999")
+        Assert.Equal("/Thai_GarviVel/TVB_Application_Report.aspx?ID=C001", Report.Location.PathAndQuery)
+        Assert.Equal("Sample Trading Co|029999999|บริษัท ตัวอย่าง จำกัด|5000000", String.Join("|", Report.Span("Label4"), Report.Span("Label13"), Report.Span("Label3"), Report.Span("Label11")))
+    End Sub
+
+    <Fact>
     Public Sub EditorLoadsPreviewsAndSavesABlock()
         Site.Sql("M_TVcouncil", "UPDATE TB_Codeforweb SET CD_HTML = 'Council5', HTML_MEMO = 'CouncilMemo5' WHERE INO = 5")
         Site.Sql("tvbc", "UPDATE TB_Codeforweb SET CD_HTML = '<b>Tvbc5</b>', HTML_MEMO = 'TvbcMemo5' WHERE INO = 5")
