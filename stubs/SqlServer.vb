@@ -52,7 +52,7 @@ Module SqlServer
                     End Select
                 Loop
             End Using
-        Catch Ex As IOException
+        Catch Ex As Exception
         Finally
             If Db IsNot Nothing Then Db.Dispose()
         End Try

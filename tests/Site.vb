@@ -44,6 +44,7 @@ Public Class Site
     Public Sub Dispose() Implements IDisposable.Dispose
         Server.Kill(True)
         Server.WaitForExit()
+        Directory.Delete(Data, True)
     End Sub
 End Class
 
