@@ -39,6 +39,11 @@ Public Class PageTests
                  NID, CID, Sid, Lid, "<img src=P" & NID & ".jpg>", "H" & NID & "|", "S" & NID & "|", "F" & NID & "|")
     End Sub
 
+    ' The headline and summary marks (H<NID>|, S<NID>|) in a text, in the order they stand.
+    Shared Function Marks(ByVal Text As String) As String
+        Return String.Concat(Regex.Matches(Text, "[HS]\d+\|"))
+    End Function
+
     Shared Function Count(ByVal Text As String, ByVal Pattern As String) As Integer
         Return Regex.Matches(Text, Pattern).Count
     End Function
@@ -57,14 +62,13 @@ Public Class PageTests
         Assert.Contains("<a href=News_Activity3.Aspx?MM=2&CID=1&NID=12 target=_blank>", Column1)
         Assert.True(Column1.IndexOf("H12|") < Column1.IndexOf("H11|"))
         Assert.Equal(2, Count(Column1, "H1\d\|"))
-        Assert.Equal("H57|H56|H55|H54|H53|H52|", String.Concat(Regex.Matches(Home.Span("Label4"), "H\d+\|")))
+        Assert.Equal("H57|H56|H55|H54|H53|H52|", Marks(Home.Span("Label4")))
         Assert.Equal(6, Count(Home.Span("Label4"), "<a href=News_Activity3.aspx\?CID=5&MM=2&NID=5&INO=19>"))
-        Assert.Equal(0, Count(Home.Span("Label4"), "S5\d\|"))
-        Assert.Equal("H67|H66|H65|H64|H63|H62|", String.Concat(Regex.Matches(Home.Span("Label5"), "H\d+\|")))
-        Assert.Equal("H76|H75|H74|H73|H72|", String.Concat(Regex.Matches(Home.Span("Label6"), "H\d+\|")))
-        Assert.Equal("H86|S86|H85|S85|H84|S84|H83|S83|H82|S82|", String.Concat(Regex.Matches(Home.Span("Label7"), "[HS]\d+\|")))
+        Assert.Equal("H67|H66|H65|H64|H63|H62|", Marks(Home.Span("Label5")))
+        Assert.Equal("H76|H75|H74|H73|H72|", Marks(Home.Span("Label6")))
+        Assert.Equal("H86|S86|H85|S85|H84|S84|H83|S83|H82|S82|", Marks(Home.Span("Label7")))
         Assert.Equal(5, Count(Home.Span("Label7"), "<a href=News_Activity3.Aspx\?MM=2&CID=8&NID=8\d target=_blank>"))
-        Assert.Equal("H96|S96|H95|S95|H94|S94|H93|S93|H92|S92|", String.Concat(Regex.Matches(Home.Span("Label20"), "[HS]\d+\|")))
+        Assert.Equal("H96|S96|H95|S95|H94|S94|H93|S93|H92|S92|", Marks(Home.Span("Label20")))
         Assert.Contains("<img src=P96.jpg>", Home.Span("Label20"))
         Assert.Equal(5, Count(Home.Span("Label20"), "<a href=News_Activity3.Aspx\?MM=2&CID=9&NID=9\d target=_blank>"))
     End Sub
@@ -79,9 +83,9 @@ Public Class PageTests
         Assert.DoesNotContain("name=""TextBox2""", Home.Page)
         Assert.DoesNotContain("name=""Button1""", Home.Page)
         Assert.Equal("รหัสสมาชิก 10001466 ชื่อสมาชิก นายสมชาย ใจดี", String.Join(" ", Home.Span("Label12"), Home.Span("Label15"), Home.Span("Label13"), Home.Span("Label16")))
-        Assert.Equal("S57|S56|S55|S54|S53|S52|", String.Concat(Regex.Matches(Home.Span("Label4"), "[HS]\d+\|")))
-        Assert.Equal("S67|S66|S65|S64|S63|S62|", String.Concat(Regex.Matches(Home.Span("Label5"), "[HS]\d+\|")))
-        Assert.Equal("S76|S75|S74|S73|S72|", String.Concat(Regex.Matches(Home.Span("Label6"), "[HS]\d+\|")))
+        Assert.Equal("S57|S56|S55|S54|S53|S52|", Marks(Home.Span("Label4")))
+        Assert.Equal("S67|S66|S65|S64|S63|S62|", Marks(Home.Span("Label5")))
+        Assert.Equal("S76|S75|S74|S73|S72|", Marks(Home.Span("Label6")))
         Assert.DoesNotContain("INO=19", Home.Page)
         Home.Open("FendaNor/News_Activity3.Aspx?MM=2&CID=1&NID=12")
         Assert.Equal("F12|", Home.Span("Label1"))
@@ -110,13 +114,13 @@ Public Class PageTests
         Reader.Open("Thai_GarviVel/News_Activity3.aspx?CID=9")
         Assert.Equal("<img src=Images/CSR_Con.jpg width=372 height=35 />", Reader.Span("Label3"))
         Dim List As String = Reader.Span("Label1")
-        Assert.Equal("H96|S96|H95|S95|H94|S94|H93|S93|H92|S92|H91|S91|", String.Concat(Regex.Matches(List, "[HS]\d+\|")))
+        Assert.Equal("H96|S96|H95|S95|H94|S94|H93|S93|H92|S92|H91|S91|", Marks(List))
         Assert.Contains("<img src=P91.jpg>", List)
         Dim Link As String = Regex.Match(List, "<a href=(News_Activity3.aspx\?CID=1&NID=93) ").Groups(1).Value
         Reader.Open(New Uri(Reader.Location, Link).ToString())
         Assert.Equal("F93|", Reader.Span("Label1"))
         Reader.Open("Thai_GarviVel/News_Activity3.aspx?CID=1")
-        Assert.Equal("H12|S12|H11|S11|", String.Concat(Regex.Matches(Reader.Span("Label1"), "[HS]\d+\|")))
+        Assert.Equal("H12|S12|H11|S11|", Marks(Reader.Span("Label1")))
         Assert.Equal("image/jpeg", New HttpClient().GetAsync(New Uri(Reader.Location, "Images/NewsandActivity_TH1.jpg")).Result.Content.Headers.ContentType.MediaType)
     End Sub
 
@@ -130,7 +134,7 @@ Public Class PageTests
         Assert.Equal("<P>Council5</P>", Page.Span("Label2"))
         For Each Column As String() In {({"Label3", "1", "H12|S12|H11|S11|"}), ({"Label4", "5", "H57|S57|H56|S56|H55|S55|H54|S54|H53|S53|H52|S52|H51|S51|"}),
                                          ({"Label5", "6", "H67|S67|H66|S66|H65|S65|H64|S64|H63|S63|H62|S62|H61|S61|"}), ({"Label6", "7", "H76|S76|H75|S75|H74|S74|H73|S73|H72|S72|H71|S71|"})}
-            Assert.Equal(Column(2), String.Concat(Regex.Matches(Page.Span(Column(0)), "[HS]\d+\|")))
+            Assert.Equal(Column(2), Marks(Page.Span(Column(0))))
             Assert.Equal(Column(2).Length \ 8, Count(Page.Span(Column(0)), "<a href=News_Activity3.Aspx\?MM=2&CID=" & Column(1) & "&NID=\d+ target=_blank>"))
         Next
         Assert.DoesNotContain("H86|", Page.Page)
@@ -143,7 +147,7 @@ Public Class PageTests
         Page.Open("FendaNor/WebForm1.aspx")
         Assert.Equal("<img src=Images/Eco_th.jpg width=135 height=35 />", Page.Span("Label1"))
         Dim Items As String = Page.Span("Label4")
-        Assert.Equal("H57|S57|H56|S56|H55|S55|H54|S54|H53|S53|H52|S52|H51|S51|", String.Concat(Regex.Matches(Items, "[HS]\d+\|")))
+        Assert.Equal("H57|S57|H56|S56|H55|S55|H54|S54|H53|S53|H52|S52|H51|S51|", Marks(Items))
         Assert.Contains("<a href=News_Activity3.Aspx?MM=2&CID=5&NID=57 target=_blank>", Items)
         Assert.Equal("<P>Block18</P>", Page.Span("Label7"))
     End Sub
