@@ -53,7 +53,9 @@ Module Module1
     Function CHECKLVL(ByVal LVL As Integer, ByVal MNUID As Integer) As String
         Dim ReturnStr As String
         Dim ClientLevel As Integer
-        ClientLevel = GetDataCol("SELECT NUMLVL FROM MENU_DETAIL WHERE DNU_ID = " & MNUID & "", "M_USE", "NUMLVL")
+        Dim Level As String = GetDataCol("SELECT NUMLVL FROM MENU_DETAIL WHERE DNU_ID = " & MNUID & "", "M_USE", "NUMLVL")
+        If Not IsNumeric(Level) Then Return "NO"
+        ClientLevel = Level
         If ClientLevel <= LVL Then
             ReturnStr = "YES"
         Else
@@ -78,12 +80,11 @@ Module Module1
         Dim DA As New SqlClient.SqlDataAdapter(StrSql, strcon)
         Dim Ds As New DataSet
         Dim Dt As DataTable
-        On Error Resume Next
         DA.Fill(Ds)
         Dt = Ds.Tables(0)
         If Dt.Rows.Count > 0 Then
             Dim Dr As DataRow = Dt.Rows(0)
-            GetDataCol = Dr(Fname)
+            GetDataCol = If(IsDBNull(Dr(Fname)), "", Dr(Fname))
         Else
             GetDataCol = "NO"
         End If
@@ -94,7 +95,6 @@ Module Module1
         Dim strcon As String = cls.Strcon
         Dim DA As New SqlClient.SqlDataAdapter(strsql, strcon)
         Dim Ds As New DataSet
-        On Error Resume Next
         DA.Fill(Ds)
         Dim Dt As DataTable
         Dt = Ds.Tables(0)
@@ -127,8 +127,9 @@ Module Module1
         Catch Err
             SQLTran.Rollback()
             Rtn += 1
+        Finally
+            Sqlcnn.Close()
         End Try
-        Sqlcnn.Close()
         Return Rtn
     End Function
 
@@ -154,6 +155,8 @@ Module Module1
             SQLTran.Rollback()
             Rtn += 1
             GetTransaction1 = Rtn
+        Finally
+            Sqlcnn.Close()
         End Try
     End Function
     Function GetExec(ByVal Strsql As String, ByVal datatable As String) As String
@@ -206,11 +209,11 @@ Module Module1
         Dim ITxtPDay, ITxtPHour As Integer
         ITxtPDay = 0
         ITxtPHour = 0
-        While TotalMin > DayMin
+        While TotalMin >= DayMin
             TotalMin = TotalMin - DayMin
             ITxtPDay += 1
         End While
-        While TotalMin > 60
+        While TotalMin >= 60
             TotalMin = TotalMin - 60
             ITxtPHour += 1
         End While
@@ -429,7 +432,7 @@ Module Module1
         Dim RCn, RNum, StrSql As String
         RCn = GetDataCol("select Rcount from running where RID=" & RunID, "M_Information", "Rcount")
         RCn = CDbl(RCn) + 1
-        StrSql = "Update Running set Rcount=" & RCn & "  where rid=" & RunID
+        StrSql = "Update Running set Rcount=" & RCn & "  where rid=" & RunID & " and Rcount=" & CDbl(RCn) - 1
         RNum = GetExec1(StrSql, "m_information")
         If RNum > 0 Then
             GetRunning = RCn
@@ -470,28 +473,28 @@ Module Module1
             txMonth = "เมษายน"
         End If
         If Val(txMonth) = 5 Then
-            txMonth = "May"
+            txMonth = "พฤษภาคม"
         End If
         If Val(txMonth) = 6 Then
-            txMonth = "June"
+            txMonth = "มิถุนายน"
         End If
         If Val(txMonth) = 7 Then
-            txMonth = "July"
+            txMonth = "กรกฎาคม"
         End If
         If Val(txMonth) = 8 Then
-            txMonth = "August"
+            txMonth = "สิงหาคม"
         End If
         If Val(txMonth) = 9 Then
-            txMonth = "September"
+            txMonth = "กันยายน"
         End If
         If Val(txMonth) = 10 Then
-            txMonth = "October"
+            txMonth = "ตุลาคม"
         End If
         If Val(txMonth) = 11 Then
-            txMonth = "November"
+            txMonth = "พฤศจิกายน"
         End If
         If Val(txMonth) = 12 Then
-            txMonth = "December"
+            txMonth = "ธันวาคม"
         End If
         ThaiDate = txYear & "-" & txMonth & "-" & txDay
     End Function
@@ -613,18 +616,18 @@ Module Module1
         'msgbox 
         Dim StrScript As String
         HttpContext.Current.Response.Write("<SCRIPT LANGUAGE=""JavaScript"">" & vbCrLf)
-        HttpContext.Current.Response.Write("alert(""" & Message & """)" & vbCrLf)
+        HttpContext.Current.Response.Write("alert(""" & HttpUtility.JavaScriptStringEncode(Message) & """)" & vbCrLf)
         HttpContext.Current.Response.Write("</SCRIPT>")
     End Sub
     Sub OpenWin(ByVal StrURL As String)
         HttpContext.Current.Response.Write("<script language=JavaScript>function opensmall(pname) {")
         HttpContext.Current.Response.Write("win=open(pname,"""",""toolbar=1,directories=0,status=1,scrollbars=1,menubar=1,resizable=1,width=600,height=400"");}</script>")
-        HttpContext.Current.Response.Write("<body onload=""opensmall('" & StrURL & "');"">")
+        HttpContext.Current.Response.Write("<body onload=""opensmall('" & HttpUtility.HtmlAttributeEncode(HttpUtility.JavaScriptStringEncode(StrURL)) & "');"">")
     End Sub
     Sub OpenWinSize(ByVal StrURL As String, ByVal SetWidth As Integer, ByVal SetHeight As Integer)
         HttpContext.Current.Response.Write("<script language=JavaScript>function opensmall(pname) {")
         HttpContext.Current.Response.Write("win=open(pname,"""",""toolbar=1,directories=0,status=1,scrollbars=1,menubar=1,resizable=1,width=" & SetWidth & ",height=" & SetHeight & """);}</script>")
-        HttpContext.Current.Response.Write("<body onload=""opensmall('" & StrURL & "');"">")
+        HttpContext.Current.Response.Write("<body onload=""opensmall('" & HttpUtility.HtmlAttributeEncode(HttpUtility.JavaScriptStringEncode(StrURL)) & "');"">")
     End Sub
     Sub CloseWin()
         HttpContext.Current.Response.Write("<body onload=""window.close();""> ")
@@ -642,9 +645,10 @@ Module Module1
         STRSQL = "SELECT " & COLRETURN & " FROM " & TBNAME & " WHERE " & COLNAME & "='" & Replace(ROWNAME, "'", "''") & "'"
         On Error Resume Next
         DOCNO = GetDataCol(STRSQL, "" & DBNAME & "", "" & COLRETURN & "")
-        STRSQL = "UPDATE " & TBNAME & " SET " & COLRETURN & "=" & (DOCNO + 1) & " WHERE " & COLNAME & "='" & Replace(ROWNAME, "'", "''") & "'"
-        STRSQL = GetExec(STRSQL, "" & DBNAME & "")
-        getcounter = DOCNO
+        STRSQL = "UPDATE " & TBNAME & " SET " & COLRETURN & "=" & (DOCNO + 1) & " WHERE " & COLNAME & "='" & Replace(ROWNAME, "'", "''") & "' AND " & COLRETURN & "=" & DOCNO
+        STRSQL = GetExec1(STRSQL, "" & DBNAME & "")
+        ' A missing row, or a count that another call moved first, changes nothing and gives -1.
+        getcounter = IIf(Val(STRSQL) > 0, DOCNO, -1)
     End Function
 
 End Module
