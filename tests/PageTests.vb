@@ -53,7 +53,7 @@ Public Class PageTests
         SeedNews()
         Dim Home As New Browser
         Home.Open("FendaNor/index.aspx")
-        Assert.Equal("<P>Block1 ", Home.Span("Label1"))
+        Assert.Equal(" Block1 ", Home.Span("Label1"))
         Assert.Equal("<P>Block5</P>", Home.Span("Label2"))
         Assert.Equal("<P>Block15</P><P>Block16</P><P>Block17</P><P>Block18</P>", Home.Span("Label8") & Home.Span("Label9") & Home.Span("Label10") & Home.Span("Label11"))
         Dim Column1 As String = Home.Span("Label3")
@@ -62,6 +62,7 @@ Public Class PageTests
         Assert.Contains("<a href=News_Activity3.Aspx?MM=2&CID=1&NID=12 target=_blank>", Column1)
         Assert.True(Column1.IndexOf("H12|") < Column1.IndexOf("H11|"))
         Assert.Equal(2, Count(Column1, "H1\d\|"))
+        Assert.StartsWith("<P>Block10</P><table", Home.Span("Label4"))
         Assert.Equal("H57|H56|H55|H54|H53|H52|", Marks(Home.Span("Label4")))
         Assert.Equal(6, Count(Home.Span("Label4"), "<a href=News_Activity3.aspx\?CID=5&MM=2&NID=5&INO=19>"))
         Assert.Equal("H67|H66|H65|H64|H63|H62|", Marks(Home.Span("Label5")))
@@ -76,13 +77,15 @@ Public Class PageTests
     <Fact>
     Public Sub SignInShowsTheMemberAndOpensNewsDetail()
         SeedNews()
-        Dim Home As New Browser
-        Home.Open("FendaNor/index.aspx")
-        Home.Click("Button1")
+        SeedMembers()
+        Dim Home As Browser = SignIn("one", "wrong")
+        Assert.Contains("name=""TextBox1""", Home.Page)
+        Assert.Equal("H57|H56|H55|H54|H53|H52|", Marks(Home.Span("Label4")))
+        Home.Click("Button1", "TextBox1", "one", "TextBox2", "secret")
         Assert.DoesNotContain("name=""TextBox1""", Home.Page)
         Assert.DoesNotContain("name=""TextBox2""", Home.Page)
         Assert.DoesNotContain("name=""Button1""", Home.Page)
-        Assert.Equal("รหัสสมาชิก 10001466 ชื่อสมาชิก นายสมชาย ใจดี", String.Join(" ", Home.Span("Label12"), Home.Span("Label15"), Home.Span("Label13"), Home.Span("Label16")))
+        Assert.Equal("รหัสสมาชิก TV0001 ชื่อสมาชิก บริษัท ตัวอย่าง จำกัด", String.Join(" ", Home.Span("Label12"), Home.Span("Label15"), Home.Span("Label13"), Home.Span("Label16")))
         Assert.Equal("S57|S56|S55|S54|S53|S52|", Marks(Home.Span("Label4")))
         Assert.Equal("S67|S66|S65|S64|S63|S62|", Marks(Home.Span("Label5")))
         Assert.Equal("S76|S75|S74|S73|S72|", Marks(Home.Span("Label6")))
@@ -104,7 +107,7 @@ Public Class PageTests
             Assert.Equal(Item(2), Reader.Span("Label1"))
         Next
         Reader.Open("Thai_GarviVel/News_Activity3.aspx?CID=1&NID=12")
-        Assert.Equal("F12|", Reader.Span("Label1"))
+        Assert.Equal("Members only", Reader.Span("Label1"))
     End Sub
 
     <Fact>
@@ -116,7 +119,7 @@ Public Class PageTests
         Dim List As String = Reader.Span("Label1")
         Assert.Equal("H96|S96|H95|S95|H94|S94|H93|S93|H92|S92|H91|S91|", Marks(List))
         Assert.Contains("<img src=P91.jpg>", List)
-        Dim Link As String = Regex.Match(List, "<a href=(News_Activity3.aspx\?CID=1&NID=93) ").Groups(1).Value
+        Dim Link As String = Regex.Match(List, "<a href=(News_Activity3.aspx\?CID=9&NID=93) ").Groups(1).Value
         Reader.Open(New Uri(Reader.Location, Link).ToString())
         Assert.Equal("F93|", Reader.Span("Label1"))
         Reader.Open("Thai_GarviVel/News_Activity3.aspx?CID=1")
@@ -130,7 +133,8 @@ Public Class PageTests
         Site.Sql("M_TVcouncil", "UPDATE TB_Codeforweb SET CD_HTML = '<P>Council' || INO || '</P>'")
         Dim Page As New Browser
         Page.Open("FendaNor/Index1.aspx")
-        Assert.Equal("<P>Council1 ", Page.Span("Label1"))
+        Assert.Equal(" Council1 ", Page.Span("Label1"))
+        Assert.StartsWith("<P>Council10</P><table", Page.Span("Label4"))
         Assert.Equal("<P>Council5</P>", Page.Span("Label2"))
         For Each Column As String() In {({"Label3", "1", "H12|S12|H11|S11|"}), ({"Label4", "5", "H57|S57|H56|S56|H55|S55|H54|S54|H53|S53|H52|S52|H51|S51|"}),
                                          ({"Label5", "6", "H67|S67|H66|S66|H65|S65|H64|S64|H63|S63|H62|S62|H61|S61|"}), ({"Label6", "7", "H76|S76|H75|S75|H74|S74|H73|S73|H72|S72|H71|S71|"})}
@@ -155,37 +159,48 @@ Public Class PageTests
     <Fact>
     Public Sub ApplicationReportShowsTheMember()
         SeedMembers()
-        Dim Report As New Browser
-        Report.Open("Thai_GarviVel/TVB_Application_Report.aspx?ID=C001")
-        Assert.Equal("C001|บริษัท ตัวอย่าง จำกัด|Sample Co|นายหนึ่ง|กรรมการ|Mr One|Director|ค้าปลีก|5000000|1 ถนนสุขุมวิท|021234567|0812345678|021234568|one@example.com|สมาชิกสามัญ|one|secret",
+        Dim Visitor As New Browser
+        Visitor.Open("Thai_GarviVel/TVB_Application_Report.aspx?ID=TV0001")
+        Assert.Equal("", Visitor.Span("Label3") & Visitor.Span("Label18") & Visitor.Span("Label19"))
+        Dim Report As Browser = SignIn("one", "secret")
+        Report.Open("Thai_GarviVel/TVB_Application_Report.aspx?ID=TV0001")
+        Assert.Equal("TV0001|บริษัท ตัวอย่าง จำกัด|Sample Co|นายหนึ่ง|กรรมการ|Mr One|Director|ค้าปลีก|5000000|1 ถนนสุขุมวิท|021234567|0812345678|021234568|one@example.com|สมาชิกสามัญ|one|secret",
                      String.Join("|", {10, 3, 4, 5, 6, 7, 8, 9, 11, 12, 13, 14, 15, 16, 17, 18, 19}.Select(Function(N) Report.Span("Label" & N))))
         Report.Click("Button1")
         Assert.Contains("alert(""การสมัครสมาชิกสำเร็จ โปรดตรวจสอบข้อมูลได้ตาม E-Mail ที่แจ้งไว้"")", Report.Page)
-        For Each Id As String In {"C002", "NONE"}
-            Report.Open("Thai_GarviVel/TVB_Application_Report.aspx?ID=" & Id)
-            Assert.Equal("", Report.Span("Label3") & Report.Span("Label10") & Report.Span("Label17"))
-        Next
+        Dim Removed As Browser = SignIn("two", "secret")
+        Removed.Open("Thai_GarviVel/TVB_Application_Report.aspx?ID=TV0002")
+        Assert.Equal("", Removed.Span("Label3") & Removed.Span("Label10") & Removed.Span("Label17"))
     End Sub
 
-    ' Member C001 (business type 1, member type 2) and C002 (Status 2, so the report leaves it out).
+    ' Member TV0001, user one (business type 1, member type 2), and TV0002, user two (Status 2, so the report leaves it out).
     Sub SeedMembers()
         Site.Sql("tvbc", "DELETE FROM Member; DELETE FROM Type_of_Business; DELETE FROM Type_Of_Member;" &
                  "INSERT INTO Type_of_Business VALUES (1, 'ค้าปลีก', 1); INSERT INTO Type_Of_Member VALUES (2, 'สมาชิกสามัญ', 1);" &
-                 "INSERT INTO Member VALUES ('C001', 'บริษัท ตัวอย่าง จำกัด', 'Sample Co', 'นายหนึ่ง', 'Mr One', 'กรรมการ', 'Director', 1, 2, 1, 5000000, '1 ถนนสุขุมวิท', '021234567', '0812345678', '021234568', 'one@example.com', 'one', 'secret');" &
-                 "INSERT INTO Member VALUES ('C002', 'บริษัท สอง', 'Two Co', 'นายสอง', 'Mr Two', 'กรรมการ', 'Director', 1, 2, 2, 1000, 'ที่อยู่', '02', '08', '02', 'two@example.com', 'two', 'secret')")
+                 "INSERT INTO Member VALUES ('TV0001', 'บริษัท ตัวอย่าง จำกัด', 'Sample Co', 'นายหนึ่ง', 'Mr One', 'กรรมการ', 'Director', 1, 2, 1, 5000000, '1 ถนนสุขุมวิท', '021234567', '0812345678', '021234568', 'one@example.com', 'one', 'secret');" &
+                 "INSERT INTO Member VALUES ('TV0002', 'บริษัท สอง', 'Two Co', 'นายสอง', 'Mr Two', 'กรรมการ', 'Director', 1, 2, 2, 1000, 'ที่อยู่', '02', '08', '02', 'two@example.com', 'two', 'secret')")
     End Sub
+
+    ' A browser that has signed in on the home page with that user name and password.
+    Shared Function SignIn(ByVal User As String, ByVal Password As String) As Browser
+        Dim Member As New Browser
+        Member.Open("FendaNor/index.aspx")
+        Member.Click("Button1", "TextBox1", User, "TextBox2", Password)
+        Return Member
+    End Function
 
     <Fact>
     Public Sub ReportEditButtonEditsTheApplication()
         SeedMembers()
-        Dim Report As New Browser
-        Report.Open("Thai_GarviVel/TVB_Application_Report.aspx?ID=C001")
+        Assert.DoesNotContain("Sample Co", New Browser().Open("Thai_GarviVel/TVB_Application.aspx?EDIT=2&ID=TV0001"))
+        Dim Report As Browser = SignIn("one", "secret")
+        Report.Open("Thai_GarviVel/TVB_Application_Report.aspx?ID=TV0001")
         Report.Click("Button2")
-        Assert.Equal("/Thai_GarviVel/TVB_Application.aspx?EDIT=2&ID=C001", Report.Location.PathAndQuery)
+        Assert.Equal("/Thai_GarviVel/TVB_Application.aspx?EDIT=2&ID=TV0001", Report.Location.PathAndQuery)
         Assert.Contains("value=""Sample Co""", Report.Page)
         Assert.Contains("value=""021234567""", Report.Page)
         Report.Click("Button1", "TextBox2", "Sample Trading Co", "TextBox9", "029999999")
-        Assert.Equal("/Thai_GarviVel/TVB_Application_Report.aspx?ID=C001", Report.Location.PathAndQuery)
+        Assert.Equal("/Thai_GarviVel/TVB_Application_Report.aspx?ID=TV0001", Report.Location.PathAndQuery)
         Assert.Equal("Sample Trading Co|029999999|บริษัท ตัวอย่าง จำกัด|5000000", String.Join("|", Report.Span("Label4"), Report.Span("Label13"), Report.Span("Label3"), Report.Span("Label11")))
     End Sub
 

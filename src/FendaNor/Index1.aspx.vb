@@ -47,8 +47,8 @@ Partial Public Class Index1
                 Dim MyRow As DataRow = Dtb1.Rows(int)
                 If MyRow("ino") = 1 Then
                     Label1.Text = Replace(MyRow("CD_HTML"), "<P>", " ")
-                    Label1.Text = Replace(MyRow("CD_HTML"), "<P>", " ")
-                    Label1.Text = Replace(MyRow("CD_HTML"), "</P>", " ")
+                    Label1.Text = Replace(Label1.Text, "<P>", " ")
+                    Label1.Text = Replace(Label1.Text, "</P>", " ")
                 End If
                 If MyRow("ino") = 5 Then
                     Label2.Text = MyRow("CD_HTML")
@@ -70,12 +70,11 @@ Partial Public Class Index1
         Strsql = "select * from dbo.TB_NewsActivity Where  Sid=1 and Lid=1   order by nid desc"
         Dtb1 = GetDataTable(Strsql, "tvbc")
         Label3.Text = "<table width=400 border=0 cellspacing=0 cellpadding=0>"
-        Label4.Text = "<table width=300 border=0 cellspacing=0 cellpadding=0>"
+        ' Label4 keeps the ino 10 block above the CID 5 column.
+        Label4.Text += "<table width=300 border=0 cellspacing=0 cellpadding=0>"
         Label5.Text = "<table width=300 border=0 cellspacing=0 cellpadding=0>"
         Label6.Text = "<table width=300 border=0 cellspacing=0 cellpadding=0>"
 
-        ' The closing table tags are added only inside this branch, so they are written only when
-        ' the query returns at least one row.
         If Dtb1.Rows.Count > 0 Then
             Dim myrow2 As DataRow
             For int As Integer = 0 To Dtb1.Rows.Count - 1
@@ -154,12 +153,11 @@ Partial Public Class Index1
 
             Next
 
-            Label3.Text += "</table>"
-            Label4.Text += "</table>"
-            Label5.Text += "</table>"
-            Label6.Text += "</table>"
-
         End If
+        Label3.Text += "</table>"
+        Label4.Text += "</table>"
+        Label5.Text += "</table>"
+        Label6.Text += "</table>"
 
 
         '================================

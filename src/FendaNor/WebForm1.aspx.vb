@@ -55,9 +55,9 @@ Public Class WebForm4
 
                 End If
             Next
-            Label4.Text += "</table>"
 
         End If
+        Label4.Text += "</table>"
 
     End Sub
 

@@ -33,13 +33,16 @@ Public Class Index
         Dim drr As DataRow
 
 
+        ' Label4 shows the ino 10 block above the CID 5 column; it is emptied first, as a postback
+        ' brings back the last page's text.
+        Label4.Text = ""
         If dt.Rows.Count > 0 Then
             For i = 0 To dt.Rows.Count - 1
                 dr = dt.Rows(i)
                 If dr("ino") = 1 Then
                     Label1.Text = Replace(dr("CD_HTML"), "<P>", " ")
-                    Label1.Text = Replace(dr("CD_HTML"), "<P>", " ")
-                    Label1.Text = Replace(dr("CD_HTML"), "</P>", " ")
+                    Label1.Text = Replace(Label1.Text, "<P>", " ")
+                    Label1.Text = Replace(Label1.Text, "</P>", " ")
                 End If
 
                 If dr("ino") = 5 Then
@@ -83,7 +86,7 @@ Public Class Index
         Dim sum_g As Integer
         Dim sum_k As Integer
         Label3.Text = "<table width=400 border=0 cellspacing=0 cellpadding=0>"
-        Label4.Text = "<table width=300 border=0 cellspacing=0 cellpadding=0>"
+        Label4.Text += "<table width=300 border=0 cellspacing=0 cellpadding=0>"
         Label5.Text = "<table width=300 border=0 cellspacing=0 cellpadding=0>"
         Label6.Text = "<table width=300 border=0 cellspacing=0 cellpadding=0>"
         Label7.Text = "<table width=300 border=0 cellspacing=0 cellpadding=0>"
@@ -168,19 +171,28 @@ Public Class Index
                 End If
             Next
 
-            Label3.Text += "</table>"
-            Label4.Text += "</table>"
-            Label5.Text += "</table>"
-            Label6.Text += "</table>"
-            Label7.Text += "</table>"
-            Label20.Text += "</table>"
-
         End If
+        Label3.Text += "</table>"
+        Label4.Text += "</table>"
+        Label5.Text += "</table>"
+        Label6.Text += "</table>"
+        Label7.Text += "</table>"
+        Label20.Text += "</table>"
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Call Login()
     End Sub
     Sub Login()
+        ' Signs in only the member whose user name and password were entered.
+        Dim cls As New MISSQL
+        cls.Database = "tvbc"
+        Strsql = "select * from Member where M_UserName=@User and M_Password=@Pass"
+        Dim DA As New SqlClient.SqlDataAdapter(Strsql, cls.Strcon)
+        DA.SelectCommand.Parameters.AddWithValue("@User", TextBox1.Text)
+        DA.SelectCommand.Parameters.AddWithValue("@Pass", TextBox2.Text)
+        Dim Member As New DataTable
+        DA.Fill(Member)
+        If Member.Rows.Count = 0 Then Exit Sub
 
         TextBox1.Visible = False
         TextBox2.Visible = False
@@ -190,8 +202,8 @@ Public Class Index
         Label16.Visible = True
         Label12.Text = "รหัสสมาชิก"
         Label13.Text = "ชื่อสมาชิก"
-        Label15.Text = "10001466"
-        Label16.Text = "นายสมชาย ใจดี"
+        Label15.Text = Member.Rows(0)("Company_ID")
+        Label16.Text = Member.Rows(0)("Company_TH")
         Session("ID") = Label15.Text
 
         If Len(Label15.Text) > 5 Then

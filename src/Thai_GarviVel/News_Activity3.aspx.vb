@@ -35,9 +35,9 @@ Public Class News_Activity3
         ' one item is shown.
         If C > 0 And Val(Server.HtmlDecode(Label2.Text)) < 1 Then
             TotalList()
-        ElseIf MM = 2 Then
+        ElseIf MM = 2 Or Len(Session("ID")) <= 5 Then
             ' Category 8 and 9 items are open to everyone; other items need a session ID longer
-            ' than five characters.
+            ' than five characters, with or without MM=2.
             If Len(Session("ID")) > 5 Or C = 8 Or C = 9 Then
                 Loadfordetail()
             Else
@@ -60,8 +60,8 @@ Public Class News_Activity3
                 Content &= "<TR>"
                 Content += "<td>" & dR("Img") & "</td><td>&nbsp;</td>"
                 Content += "<td valign=top><h3><font color=#FF0000>" & dR("NHeadLine") & "</font></h3>"
-                ' Each link sets CID=1 and no MM, so the page it opens goes to Loadfordetail.
-                Content += "</P>" & dR("NMin") & " <a href=News_Activity3.aspx?CID=1&NID=" & dR("NID") & " target=_blank><font color=#FF0000 style=font-size:12px>อ่านต่อ..</font></a></td></tr>"
+                ' Each link carries the item's CID and no MM.
+                Content += "</P>" & dR("NMin") & " <a href=News_Activity3.aspx?CID=" & dR("CID") & "&NID=" & dR("NID") & " target=_blank><font color=#FF0000 style=font-size:12px>อ่านต่อ..</font></a></td></tr>"
                 Content &= "<tr><td>&nbsp;</td><td>&nbsp;</td> <td></td></tr>"
             Next
             Content &= "</table>"

@@ -32,6 +32,8 @@ Public Class TVB_Application
         If Not IsPostBack Then Reload_Data()
     End Sub
     Sub Reload_Data()
+        ' Only the signed-in member reads or changes their own application.
+        If Request.QueryString("ID") <> Session("ID") Then Exit Sub
         Dim cls As New MISSQL
         cls.Database = "tvbc"
         Strsql = "select * From Member Where Company_ID=@ID"
@@ -49,6 +51,7 @@ Public Class TVB_Application
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        If Request.QueryString("ID") <> Session("ID") Then Exit Sub
         Dim cls As New MISSQL
         cls.Database = "tvbc"
         Strsql = "Update Member set Company_TH=@Company_TH, Company_EN=@Company_EN, Aut_Name_TH=@Aut_Name_TH, Aut_Name_EN=@Aut_Name_EN, Aut_Position_TH=@Aut_Position_TH, Aut_Position_EN=@Aut_Position_EN,"

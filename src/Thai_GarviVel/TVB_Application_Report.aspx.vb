@@ -26,6 +26,8 @@ Public Class TVB_Application_Report
     End Sub
     Sub Reload_Data()
         Dim Tmp_Mem_ID As String = Request.QueryString("ID")
+        ' Only the signed-in member sees their own application.
+        If Tmp_Mem_ID <> Session("ID") Then Exit Sub
         Strsql = " select M.* ,BST.Business_Desc,TOM.Member_Type_Desc From Member M,Type_of_Business BST,Type_Of_Member TOM Where M.Business_Type=BST.Business_type_id and M.Member_Type=TOM.Member_Type_ID and M.Status <>2 and TOM.Status <>2 and BST.Status <>2 and M.Company_ID='" & Replace(Tmp_Mem_ID, "'", "''") & "'"
         Dim Tmp_Dt As DataTable = GetDataTable(Strsql, "tvbc")
         If Tmp_Dt.Rows.Count > 0 Then
