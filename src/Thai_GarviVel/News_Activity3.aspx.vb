@@ -41,7 +41,7 @@ Public Class News_Activity3
             If Len(Session("ID")) > 5 Or C = 8 Or C = 9 Then
                 Loadfordetail()
             Else
-                NoSeesion()
+                NoSession()
             End If
         Else
             Loadfordetail()
@@ -74,7 +74,7 @@ Public Class News_Activity3
         Strsql = " Select * from TB_NewsActivity where Nid=" & CLng(Val(Server.HtmlDecode(Label2.Text))).ToString()
         Label1.Text = GetDataCol(Strsql, "tvbc", "Nfull")
     End Sub
-    Sub NoSeesion()
+    Sub NoSession()
         Strsql = " Select * from TB_Codeforweb where INO=19"
         Label1.Text = GetDataCol(Strsql, "tvbc", "CD_HTML")
     End Sub
