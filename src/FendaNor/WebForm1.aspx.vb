@@ -27,16 +27,15 @@ Public Class WebForm4
         ' Rows come highest nid first, which sets the order the items appear in.
         strsql = "select * from dbo.TB_NewsActivity Where cid in (5,6,7) and Sid=1 and Lid=1   order by nid desc"
 
-        Dim thr As DataTable = GetDataTable(strsql, "tvbc")
-        thr = GetDataTable(strsql, "tvbc")
+        Dim Dt As DataTable = GetDataTable(strsql, "tvbc")
 
         Label4.Text = "<table width=300 border=0 cellspacing=0 cellpadding=0>"
 
-        If thr.Rows.Count > 0 Then
+        If Dt.Rows.Count > 0 Then
 
-            For i As Integer = 0 To thr.Rows.Count - 1
+            For i As Integer = 0 To Dt.Rows.Count - 1
 
-                Dim objR As DataRow = thr.Rows(i)
+                Dim objR As DataRow = Dt.Rows(i)
 
                 ' The query also returns cid 6 and 7, but only cid 5 rows are rendered.
                 If objR("CID") = 5 Then
@@ -64,13 +63,13 @@ Public Class WebForm4
     Sub LoadImage()
 
         strsql = " select  * from  TB_Codeforweb order by 1"
-        Dim thr As DataTable = GetDataTable(strsql, "tvbc")
+        Dim Dt As DataTable = GetDataTable(strsql, "tvbc")
 
-        If thr.Rows.Count > 0 Then
+        If Dt.Rows.Count > 0 Then
 
-            For i As Integer = 0 To thr.Rows.Count - 1
+            For i As Integer = 0 To Dt.Rows.Count - 1
 
-                Dim objR As DataRow = thr.Rows(i)
+                Dim objR As DataRow = Dt.Rows(i)
 
                 ' If several rows have ino 18, the last in first-column order wins, since the loop
                 ' never stops early.
