@@ -43,8 +43,8 @@ Partial Public Class Index1
         ' Only rows with ino 1, 5 or 10 are used. If several rows share an ino, the one latest in
         ' the "order by 1" order wins.
         If Dtb1.Rows.Count > 0 Then
-            For int As Integer = 0 To Dtb1.Rows.Count - 1
-                Dim MyRow As DataRow = Dtb1.Rows(int)
+            For I As Integer = 0 To Dtb1.Rows.Count - 1
+                Dim MyRow As DataRow = Dtb1.Rows(I)
                 If MyRow("ino") = 1 Then
                     Label1.Text = Replace(MyRow("CD_HTML"), "<P>", " ")
                     Label1.Text = Replace(Label1.Text, "<P>", " ")
@@ -77,8 +77,8 @@ Partial Public Class Index1
 
         If Dtb1.Rows.Count > 0 Then
             Dim myrow2 As DataRow
-            For int As Integer = 0 To Dtb1.Rows.Count - 1
-                myrow2 = Dtb1.Rows(int)
+            For I As Integer = 0 To Dtb1.Rows.Count - 1
+                myrow2 = Dtb1.Rows(I)
 
                 ' CID 1, 5, 6 and 7 feed Label3 to Label6. Rows with any other CID are skipped.
                 ' Rows arrive by nid descending, so each column lists the highest nid first.
@@ -99,7 +99,7 @@ Partial Public Class Index1
                     Label3.Text += "</table></td>"
                     ' The link passes MM=2 with the row's CID and NID and opens in a new window.
                     ' The other three columns build the same link.
-                    Label3.Text += "</tr> <tr><td  valign=top style=font-size:14px align=right ><a href=News_Activity3.Aspx?MM=2" & "&CID=" & myrow2("CID") & "&NID=" & myrow2("NID") & " target=_blank>อ่านต่อ... </a></td></tr><tr><td  valign=top style=font-size:14px align=right > &nbsp;</td></tr>"
+                    Label3.Text += "</tr> <tr><td  valign=top style=font-size:14px align=right ><a href=News_Activity3.Aspx?MM=2&CID=" & myrow2("CID") & "&NID=" & myrow2("NID") & " target=_blank>อ่านต่อ... </a></td></tr><tr><td  valign=top style=font-size:14px align=right > &nbsp;</td></tr>"
 
 
                 End If
@@ -114,7 +114,7 @@ Partial Public Class Index1
                     Label4.Text += "<tr><td width=10 px valign=middle></td><td width=10>&nbsp;</td><td width=280px  valign=top style=font-size:14px>" & myrow2("Nmin") & "</td></tr>"
 
                     Label4.Text += "</table></td>"
-                    Label4.Text += "</tr> <tr><td  valign=top style=font-size:14px align=right ><a href=News_Activity3.Aspx?MM=2" & "&CID=" & myrow2("CID") & "&NID=" & myrow2("NID") & " target=_blank>อ่านต่อ... </a></td></tr><tr><td  valign=top style=font-size:14px align=right > &nbsp;</td></tr>"
+                    Label4.Text += "</tr> <tr><td  valign=top style=font-size:14px align=right ><a href=News_Activity3.Aspx?MM=2&CID=" & myrow2("CID") & "&NID=" & myrow2("NID") & " target=_blank>อ่านต่อ... </a></td></tr><tr><td  valign=top style=font-size:14px align=right > &nbsp;</td></tr>"
 
 
                 End If
@@ -130,7 +130,7 @@ Partial Public Class Index1
                     Label5.Text += "<tr><td width=10 px valign=middle></td><td width=10>&nbsp;</td><td width=280px  valign=top style=font-size:14px>" & myrow2("Nmin") & "</td></tr>"
 
                     Label5.Text += "</table></td>"
-                    Label5.Text += "</tr> <tr><td  valign=top style=font-size:14px align=right ><a href=News_Activity3.Aspx?MM=2" & "&CID=" & myrow2("CID") & "&NID=" & myrow2("NID") & " target=_blank>อ่านต่อ... </a></td></tr><tr><td  valign=top style=font-size:14px align=right > &nbsp;</td></tr>"
+                    Label5.Text += "</tr> <tr><td  valign=top style=font-size:14px align=right ><a href=News_Activity3.Aspx?MM=2&CID=" & myrow2("CID") & "&NID=" & myrow2("NID") & " target=_blank>อ่านต่อ... </a></td></tr><tr><td  valign=top style=font-size:14px align=right > &nbsp;</td></tr>"
 
 
                 End If
@@ -145,7 +145,7 @@ Partial Public Class Index1
                     Label6.Text += "<tr><td width=10 px valign=middle></td><td width=10>&nbsp;</td><td width=280px  valign=top style=font-size:14px>" & myrow2("Nmin") & "</td></tr>"
 
                     Label6.Text += "</table></td>"
-                    Label6.Text += "</tr> <tr><td  valign=top style=font-size:14px align=right ><a href=News_Activity3.Aspx?MM=2" & "&CID=" & myrow2("CID") & "&NID=" & myrow2("NID") & " target=_blank>อ่านต่อ... </a></td></tr><tr><td  valign=top style=font-size:14px align=right > &nbsp;</td></tr>"
+                    Label6.Text += "</tr> <tr><td  valign=top style=font-size:14px align=right ><a href=News_Activity3.Aspx?MM=2&CID=" & myrow2("CID") & "&NID=" & myrow2("NID") & " target=_blank>อ่านต่อ... </a></td></tr><tr><td  valign=top style=font-size:14px align=right > &nbsp;</td></tr>"
 
 
                 End If
