@@ -39,7 +39,6 @@ Module Module1
         DA.Fill(dsL)
         Dim dt As DataTable = dsL.Tables(0)
         If dt.Rows.Count > 0 Then
-            Dim dr As DataRow = dt.Rows(0)
             Return "YES"
         Else
             Return "NO"
@@ -163,7 +162,6 @@ Module Module1
         Dim Rtn As Integer
         Dim cls As New MISSQL
         cls.Database = datatable
-        Dim strcon As String = cls.Strcon
         Rtn = cls.Execute(Strsql)
 
         If Rtn > 0 Then
@@ -178,7 +176,6 @@ Module Module1
         Dim Rtn As Integer
         Dim cls As New MISSQL
         cls.Database = datatable
-        Dim strcon As String = cls.Strcon
         Rtn = cls.Execute(Strsql)
         GetExec1 = (Rtn)
 
@@ -255,7 +252,7 @@ Module Module1
 
     End Function
     Function ChangeD2N(ByVal S_Date As String) As Integer
-        Dim EYY, MM_1, i, MMM As Integer
+        Dim EYY, MM_1 As Integer
         Dim MM As String
         Dim DD As String
         If Val(Right(S_Date, 4)) < 2500 Then
@@ -271,7 +268,7 @@ Module Module1
         ChangeD2N = EYY & MM & DD
     End Function
     Function ChangeD2N1(ByVal S_Date As String) As Integer
-        Dim EYY, MM_1, i, MMM As Integer
+        Dim EYY As Integer
         Dim MM As String
         Dim DD As String
         S_Date = SetDateYYYYMMDD(S_Date)
@@ -289,7 +286,7 @@ Module Module1
         ChangeD2N1 = EYY & MM & DD
     End Function
     Function ChangeD2NE(ByVal S_Date As String) As Integer
-        Dim EYY, MM_1, i, MMM As Integer
+        Dim EYY, MM_1 As Integer
         Dim MM As String
         Dim DD As String
         If Val(Right(S_Date, 4)) > 2500 Then
@@ -561,8 +558,6 @@ Module Module1
     End Function
     Function DsGroup_month(ByVal Vint As Integer) As String
         Dim YY As String
-        Dim YY1 As String
-        Dim YY2 As String
         YY = CStr(ThYear(Microsoft.VisualBasic.Year(Now)))
         YY = Right(YY, 2)
 
@@ -614,7 +609,6 @@ Module Module1
     End Function
     Sub SendMsg(ByVal Message As String)
         'msgbox 
-        Dim StrScript As String
         HttpContext.Current.Response.Write("<SCRIPT LANGUAGE=""JavaScript"">" & vbCrLf)
         HttpContext.Current.Response.Write("alert(""" & HttpUtility.JavaScriptStringEncode(Message) & """)" & vbCrLf)
         HttpContext.Current.Response.Write("</SCRIPT>")
@@ -644,9 +638,9 @@ Module Module1
 
         STRSQL = "SELECT " & COLRETURN & " FROM " & TBNAME & " WHERE " & COLNAME & "='" & Replace(ROWNAME, "'", "''") & "'"
         On Error Resume Next
-        DOCNO = GetDataCol(STRSQL, "" & DBNAME & "", "" & COLRETURN & "")
+        DOCNO = GetDataCol(STRSQL, DBNAME, COLRETURN)
         STRSQL = "UPDATE " & TBNAME & " SET " & COLRETURN & "=" & (DOCNO + 1) & " WHERE " & COLNAME & "='" & Replace(ROWNAME, "'", "''") & "' AND " & COLRETURN & "=" & DOCNO
-        STRSQL = GetExec1(STRSQL, "" & DBNAME & "")
+        STRSQL = GetExec1(STRSQL, DBNAME)
         ' A missing row, or a count that another call moved first, changes nothing and gives -1.
         getcounter = IIf(Val(STRSQL) > 0, DOCNO, -1)
     End Function
