@@ -47,7 +47,6 @@ Partial Public Class Index1
                 Dim MyRow As DataRow = Dtb1.Rows(I)
                 If MyRow("ino") = 1 Then
                     Label1.Text = Replace(MyRow("CD_HTML"), "<P>", " ")
-                    Label1.Text = Replace(Label1.Text, "<P>", " ")
                     Label1.Text = Replace(Label1.Text, "</P>", " ")
                 End If
                 If MyRow("ino") = 5 Then

@@ -41,7 +41,6 @@ Public Class Index
                 dr = dt.Rows(i)
                 If dr("ino") = 1 Then
                     Label1.Text = Replace(dr("CD_HTML"), "<P>", " ")
-                    Label1.Text = Replace(Label1.Text, "<P>", " ")
                     Label1.Text = Replace(Label1.Text, "</P>", " ")
                 End If
 
